@@ -175,12 +175,12 @@
                                 </th>
                                  <th class="header" align="center" style="height: 25px; vertical-align: middle;"
                                     scope="col">
-                                    Date
+                                    Patient Name
                                 </th>
                                
                                 <th class="header" align="center" style="height: 25px; vertical-align: middle;"
                                     scope="col">
-                                    Patient Name
+                                    Date
                                 </th>
                                
                             </tr>
