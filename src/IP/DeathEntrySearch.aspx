@@ -11,7 +11,8 @@
     <link href="../jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css" rel="stylesheet" type="text/css" />
     <link href="../CSS/jquery-DT-pagination.css" rel="stylesheet" type="text/css" />
     <script src="../JS/jquery.min.js" type="text/javascript"></script>
-    <script src="../.Js/EMRCommonMethods.min.js" type="text/javascript"></script>
+    <script src="../JS/jquery-ui.js" type="text/javascript"></script>
+    <script src="../JS/EMRCommonMethods.min.js" type="text/javascript"></script>
 
     <script src="../JS/jquery.twbsPagination.js" type="text/javascript"></script>
     <script type="text/javascript">
@@ -194,7 +195,9 @@
                                         <%#Container.DataItem("DR_NO")%>
                                     </td>
                                     <td>
+                                        <a id="lnkPtno" href="javascript:void(0);">
                                         <%#Container.DataItem("PT_NO")%>
+                                        </a>
                                         <input type="hidden" id="hdPtNo" value='<%#Container.DataItem("PT_NO")%>' />
                                         <input type="hidden" id="hdDrSlNo" value='<%#Container.DataItem("DR_SLNO")%>' />
                                         <input type="hidden" id="hdIPOP" value='<%#Container.DataItem("IPOP")%>' />
@@ -202,7 +205,9 @@
                                         <input type="hidden" id="hdOPVal" value='<%#Container.DataItem("VSC_SLNO")%>' />
                                     </td>
                                     <td style="text-overflow:ellipsis;max-width:100px;overflow:hidden;white-space:nowrap;" title='<%#Container.DataItem("sac_alias")%>.<%#Container.DataItem("PTC_PTNAME")%>'>
+                                        <a id="lnkPtname" href="javascript:void(0);">
                                         <%#Container.DataItem("sac_alias")%>.<%#Container.DataItem("PTC_PTNAME")%>
+                                        </a>
                                       
                                       
                                     </td>
